@@ -7,6 +7,7 @@ Module Module1
         objDstDatum = New GpsDatumParameters
         ' 4326 is the EPSG code for WGS84, the source datum.
         objSrcDatum.LoadFromId(4326)
+        objDstDatum.LoadFromId(4267)
         objProjection.Latitude = 33.59
         ' West longitudes are negative, so 112.15 W is -112.15.
         objProjection.Longitude = -112.15

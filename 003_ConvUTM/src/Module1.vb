@@ -5,8 +5,8 @@ Module Module1
 
     Public Sub Main()
 
-        objProjection = New GpsToolkit.GpsProjectionClass
-        objDatum = New GpsToolkit.GpsDatumParametersClass
+        objProjection = New GpsToolkit.GpsProjection
+        objDatum = New GpsToolkit.GpsDatumParameters
 
         objDatum.LoadFromId(4326)           'WGS84 id
 
@@ -18,7 +18,7 @@ Module Module1
 
         ' ToUTM reports failure through LastError, so Northing and Easting are printed only when
         ' it is NoError.
-        If objProjection.LastError = GpsToolkit.GpsToolkitError.NoError Then
+        If objProjection.LastError = GpsToolkit.GpsError.gpeNoError Then
             Console.WriteLine("(WGS84) 55.400 N, 2.890 W => (UTM WGS84) Norhing: {0}, Easting: {1}", _
                 objProjection.Northing, objProjection.Easting)
         Else
