@@ -12,6 +12,9 @@ Public Enum GpsGridType
 End Enum
 
 Public Class GpsConstants
+    Friend Const TransverseMercator As String = "Transverse_Mercator"
+    ' The kind of projection that a user grid sets in GpsGridParameters.Projection.
+    Public ReadOnly gpTransverseMercator As String = TransverseMercator
 End Class
 
 Public Class GpsDatumParameters
@@ -50,7 +53,7 @@ Public Class GpsGridParameters
     End Sub
 
     Private Sub LoadArizonaCentral(ByVal dFalseEasting As Double, ByVal dMetersPerUnit As Double)
-        Projection = "Transverse_Mercator" : OriginLatitude = 31 : CentralMeridian = -111.9166666667
+        Projection = GpsConstants.TransverseMercator : OriginLatitude = 31 : CentralMeridian = -111.9166666667
         ScaleFactor = 0.9999 : FalseEasting = dFalseEasting : FalseNorthing = 0 : MetersPerUnit = dMetersPerUnit
     End Sub
 
@@ -72,7 +75,7 @@ Public Class GpsProjection
     ' UTM zone of the longitude; south of the equator the false northing is 10000000 m.
     Public Sub ToUTM(ByVal objDatum As GpsDatumParameters)
         TransformGrid(New GpsGridParameters With {.Datum = objDatum}, New GpsGridParameters With {.Datum = objDatum,
-            .Projection = "Transverse_Mercator", .CentralMeridian = Int((Longitude + 180) / 6 + 1) * 6 - 183,
+            .Projection = GpsConstants.TransverseMercator, .CentralMeridian = Int((Longitude + 180) / 6 + 1) * 6 - 183,
             .ScaleFactor = 0.9996, .FalseEasting = 500000, .FalseNorthing = If(Latitude < 0, 10000000, 0), .MetersPerUnit = 1})
     End Sub
 
