@@ -13,7 +13,7 @@ Module Module1
         objProjection.Longitude = -112.15
         objProjection.TransformDatum(objSrcDatum, objDstDatum)
         ' Any nonzero LastError prints the code and description instead of coordinates.
-        If objProjection.LastError = 0 Then
+        If objProjection.LastError = GpsError.gpeNoError Then
             System.Console.WriteLine("(WGS84) 33.590 N, 112.15 W => (NAD27) {0} N, {1} W", objProjection.Latitude, _
                               objProjection.Longitude)
         Else

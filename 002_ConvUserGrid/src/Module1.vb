@@ -51,7 +51,7 @@ Module Module1
 		objProjection.Longitude = -111.89
 		objProjection.TransformGrid(objGridSrc, objGridDst)
 
-		If objProjection.LastError = 0 Then
+		If objProjection.LastError = GpsToolkit.GpsError.gpeNoError Then
 			Console.WriteLine("(WGS84) 34.165 N, 111.89 W => (User grid) Northing: {0:0.00}, Easting: {1:0.00} (Meter)", _
 				objProjection.Northing, objProjection.Easting)
 		Else

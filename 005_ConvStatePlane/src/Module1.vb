@@ -24,7 +24,7 @@ Module Module1
         objProjection.TransformGrid(objSrcGrid, objDstGrid)
 
         ' Check for errors
-        If objProjection.LastError = 0 Then
+        If objProjection.LastError = GpsToolkit.GpsError.gpeNoError Then
             ' Northing and Easting are read only when LastError is 0.
             Console.WriteLine("(NAD27 => SPCS83 Arizona Central #0202)")
             Console.WriteLine("Norhing: {0:0.00}, Easting: {1:0.00} (Meter)", _
