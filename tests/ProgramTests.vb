@@ -20,7 +20,7 @@ Public Class ProgramTests
     <Fact> Public Sub UnloadedDatumSetsErrorAndKeepsPoint()
         Dim objProjection As New GpsProjection With {.Latitude = 34.165, .Longitude = -111.89}
         Dim objGrid As New GpsGridParameters
-        objGrid.LoadFromId(4326)
+        objGrid.LoadFromId(GpsGridType.gtGeographicWgs84)
         objProjection.TransformGrid(objGrid, New GpsGridParameters With {.Datum = New GpsDatumParameters})
         Assert.Equal(GpsError.gpeUnknownGrid, objProjection.LastError)
         Assert.Equal({34.165, -111.89, 0, 0}, {objProjection.Latitude, objProjection.Longitude, objProjection.Northing, objProjection.Easting})
